@@ -35,7 +35,12 @@ Module Program
 
     Private Sub PrintValidationErrors(ByVal proxy As DeleteElectronicFilesActivityProxy)
         Dim errors As New ValidationErrorCollection()
-        proxy.Validate(errors)
+        Try
+            proxy.Validate(errors)
+        Catch ex As Exception
+            ' A value the proxy cannot read fails its validation; the designer reports it as an error.
+            errors.AddError(ex.Message)
+        End Try
         For Each message As String In errors
             Console.WriteLine("Validation error: " & message)
         Next
