@@ -9,15 +9,11 @@ Namespace Laserfiche.ComponentModel
     Public Class PropertyValueChangedEventArgs
         Inherits EventArgs
 
-        Public Sub New(ByVal propertyName As String, ByVal oldValue As Object, ByVal newValue As Object)
+        Public Sub New(ByVal propertyName As String)
             Me.PropertyName = propertyName
-            Me.OldValue = oldValue
-            Me.NewValue = newValue
         End Sub
 
         Public ReadOnly Property PropertyName As String
-        Public ReadOnly Property OldValue As Object
-        Public ReadOnly Property NewValue As Object
     End Class
 
 End Namespace

@@ -147,7 +147,8 @@ Namespace Laserfiche.Custom.Activities
         End Property
 
         Protected Sub OnPropertyChanged(ByVal propertyName As String, ByVal oldValue As Object, ByVal newValue As Object)
-            RaiseEvent PropertyChanged(Me, New PropertyValueChangedEventArgs(propertyName, oldValue, newValue))
+            ' The designer's editors follow the property by name; the values are read back from the proxy.
+            RaiseEvent PropertyChanged(Me, New PropertyValueChangedEventArgs(propertyName))
         End Sub
 
         Public Overridable Function GetPropertyNames() As ReadOnlyCollection(Of String)
