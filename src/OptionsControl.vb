@@ -86,6 +86,7 @@ Partial Public Class OptionsControl
             Me.Updating = False
 
         Catch ex As System.Exception
+            Me.Updating = False
             Laserfiche.UI.LfMessageBox.Show(ex.Message, "Error", Laserfiche.UI.LfMessageBoxConfiguration.OK)
         End Try
     End Sub

@@ -79,14 +79,19 @@ Public Class DesignerTests
         Dim proxy As New DeleteElectronicFilesActivityProxy() With {.Options = "not options"}
         Dim messages As New StringWriter()
         Dim standardError As TextWriter = Console.Error
+        Dim editor As OptionsControl
         Console.SetError(messages)
         Try
-            Open(Of OptionsControl)(proxy, "Options")
+            editor = Open(Of OptionsControl)(proxy, "Options")
         Finally
             Console.SetError(standardError)
         End Try
         Assert.StartsWith("Error: ", messages.ToString())
         Assert.Equal("not options", proxy.Options)
+
+        ' A change the user makes after the error is still saved.
+        editor.uiPurgeFilesCheckBox.Checked = True
+        Assert.True(StoredOptions(proxy).PurgeEntries)
     End Sub
 
     <Fact>
