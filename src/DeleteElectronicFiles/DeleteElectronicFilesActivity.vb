@@ -107,11 +107,12 @@ Namespace DeleteElectronicFiles
 
                 license = LicenseModule.CreateLicense()
 
-                ' This call sits outside the Try blocks, so an exception here leaves Execute
-                ' without setting Success or ReturnMessage.
-                doc = Laserfiche.RepositoryAccess.Entry.GetEntryInfo(Identifier, session)
-
                 Try
+
+                    ' This call sits outside the inner Try, so an exception here leaves Execute
+                    ' without setting Success or ReturnMessage; the Finally still releases the
+                    ' session and the license.
+                    doc = Laserfiche.RepositoryAccess.Entry.GetEntryInfo(Identifier, session)
 
                     Try
                         If license.Status <> LicenseStatus.Valid Then
@@ -263,7 +264,7 @@ Namespace DeleteElectronicFiles
 
 
                 Finally
-                    doc.Dispose()
+                    If (doc IsNot Nothing) Then doc.Dispose()
                     session.Close()
                     license.Dispose()
                 End Try
