@@ -103,7 +103,7 @@ Namespace DeleteElectronicFiles
 
                 Dim license As CryptoLicense = Nothing
 
-                Dim doc As EntryInfo
+                Dim doc As EntryInfo = Nothing
 
                 license = LicenseModule.CreateLicense()
 
